@@ -130,12 +130,20 @@ Public Class Funktionen
         End Select
     End Function
     Public Shared Sub Notification(ByVal title As String, ByVal body As String, ByVal ni As NotifyIcon, Optional ByVal icon As ToolTipIcon = ToolTipIcon.Info)
+        ' A balloon that the new one replaces must not hide the icon.
+        RemoveHandler ni.BalloonTipClosed, AddressOf hideIcon
+        RemoveHandler ni.BalloonTipClicked, AddressOf hideIcon
         ni.Visible = True
         ni.BalloonTipIcon = icon
         ni.BalloonTipText = body
         ni.BalloonTipTitle = title
         ni.ShowBalloonTip(10000)
-        ni.Visible = False
+        ' Hiding the icon now would dismiss the balloon, so it is hidden once the balloon closes or is clicked.
+        AddHandler ni.BalloonTipClosed, AddressOf hideIcon
+        AddHandler ni.BalloonTipClicked, AddressOf hideIcon
+    End Sub
+    Private Shared Sub hideIcon(ByVal sender As Object, ByVal e As EventArgs)
+        CType(sender, NotifyIcon).Visible = False
     End Sub
     Public Shared Function convertString(ByVal from As System.Text.Encoding, ByVal too As System.Text.Encoding, ByVal str As String) As String
         ' The text is encoded with "from", then the bytes are re-encoded and decoded with "too".

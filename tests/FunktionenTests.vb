@@ -63,12 +63,17 @@ Public Class FunktionenTests
     End Sub
 
     <Fact>
-    Public Sub Notification_SetsTheBalloonAndHidesTheIconAgain()
+    Public Sub Notification_KeepsTheIconUntilTheBalloonCloses()
         Using ni As New NotifyIcon()
+            ' A second balloon replaces the first, which must not hide the icon.
+            Funktionen.Notification("Alt", "Alt", ni)
             Funktionen.Notification("Titel", "Text", ni)
             Assert.Equal("Titel", ni.BalloonTipTitle)
             Assert.Equal("Text", ni.BalloonTipText)
             Assert.Equal(ToolTipIcon.Info, ni.BalloonTipIcon)
+            Assert.True(ni.Visible)
+            ' What the balloon's timeout does, without waiting for it.
+            GetType(NotifyIcon).GetMethod("OnBalloonTipClosed", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ni, {EventArgs.Empty})
             Assert.False(ni.Visible)
         End Using
     End Sub
