@@ -9,8 +9,8 @@ Public Class Funktionen
         Dim strTemp As String = ""
 
 
-        ' The text is hashed as ASCII bytes, so the same string always gives the same hash.
-        arrData = System.Text.Encoding.ASCII.GetBytes(strString)
+        ' The text is hashed as UTF-8 bytes, so text with umlauts gives a hash of its own.
+        arrData = System.Text.Encoding.UTF8.GetBytes(strString)
         arrHash = objMD5.ComputeHash(arrData)
 
         For i As Integer = 0 To arrHash.Length - 1

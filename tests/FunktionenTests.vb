@@ -3,6 +3,8 @@ Public Class FunktionenTests
     Public Sub MD5StringHash_GivesUppercaseHexWithZeroPadding()
         ' The hash of "TelmeLia" holds the byte 0C, which Hex alone would give as "C".
         Assert.Equal("3A2F4C760C412CB543935D12126891F1", Funktionen.MD5StringHash("TelmeLia"))
+        ' Umlauts are hashed as UTF-8, not all as the same "?".
+        Assert.Equal("49C5F675B49037B6044B803AC9D1A6D7", Funktionen.MD5StringHash("Grüße"))
     End Sub
 
     <Theory>
