@@ -30,8 +30,8 @@ Public Class Funktionen
     ''' </summary>
     Public Shared Function Str2Dbl(ByVal str As String) As Double
         If (str.Contains("."c)) Then
-            Dim zahl1 As String = str.Split(CChar("."))(0)
-            Dim zahl2 As String = str.Split(CChar("."))(1)
+            Dim zahl1 As String = str.Split("."c)(0)
+            Dim zahl2 As String = str.Split("."c)(1)
             Dim z1 = CDbl(zahl1)
             Dim z2 = CDbl(zahl2) / 10 ^ zahl2.Trim().Length
             ' A minus sign sits only on the whole part, so the fraction must be subtracted:
@@ -39,8 +39,8 @@ Public Class Funktionen
             If zahl1.Trim().StartsWith("-") Then Return z1 - z2
             Return z1 + z2
         ElseIf (str.Contains(","c)) Then
-            Dim zahl1 As String = str.Split(CChar(","))(0)
-            Dim zahl2 As String = str.Split(CChar(","))(1)
+            Dim zahl1 As String = str.Split(","c)(0)
+            Dim zahl2 As String = str.Split(","c)(1)
             Dim z1 = CDbl(zahl1)
             Dim z2 = CDbl(zahl2) / 10 ^ zahl2.Trim().Length
             If zahl1.Trim().StartsWith("-") Then Return z1 - z2
